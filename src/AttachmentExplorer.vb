@@ -49,6 +49,7 @@ Public Class AttachmentExplorer
             registered = False
         End If
         ToolStripComboFolderFilter.Text = My.Settings.DefaultFolderFilter
+        Me.StartPosition = FormStartPosition.Manual
         Me.Location = My.Settings.FormLocation
         setupExtGroup()
         If registered Or Not ConnectedToInternet() Then
@@ -292,7 +293,7 @@ Public Class AttachmentExplorer
         Dim oFolders As Outlook.Folders = oFolder.Folders
         If (oFolders.Count And Not StopSearch) Then
             For Each SubFolder In oFolders
-                Select Case (folderFilter)
+                Select Case (Trim(folderFilter))
                     Case "Inbox Only"
                         If SubFolder.FolderPath.EndsWith("Inbox") Then
                             iFolder = iFolder + 1
@@ -351,6 +352,8 @@ Public Class AttachmentExplorer
                             LoadAttactmentToTree(SubFolder)
                             LoadFolderList(SubFolder, folderFilter)
                             ToolStripProgressBar1.Value = iFolder
+                        ElseIf InStr(folderFilter, SubFolder.FolderPath & "\") = 1 Then
+                            LoadFolderList(SubFolder, folderFilter)
                         End If
                 End Select
 
@@ -530,6 +533,7 @@ Public Class AttachmentExplorer
 
             End If
             FileHash = New Hashtable
+            DataListView = Nothing
 
             setupExtGroup()
             Try
@@ -576,6 +580,7 @@ Public Class AttachmentExplorer
     Private Sub AttachExplorer_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         frmHandle = 0
         My.Settings.FormLocation = Me.Location
+        My.Settings.HashView = HashListView.View
         My.Settings.Save()
     End Sub
 
@@ -705,7 +710,7 @@ Public Class AttachmentExplorer
     ' Sort the items by the clicked column's value.
     ' Sort the column.
     Private Sub HashListView_ColumnClick(ByVal sender As Object, _
-        ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+        ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles HashListView.ColumnClick
         ' Locate the clicked column.
         Dim clicked_column As ColumnHeader = sender.Columns(e.Column)
 

@@ -72,12 +72,12 @@ Public Class Options
 
 #Region "Event Handlers"
 
-    Private Sub chkFuzzyMatch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkFuzzyMatch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFuzzyMatch.CheckedChanged
 
         ToolTip1.SetToolTip(chkFuzzyMatch, "Check here if you want to fuzzy match file names, instead of exact match. Fuzzy Match takes more time though.")
     End Sub
 
-    Private Sub tkThreshold_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tkThreshold_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkThreshold.MouseHover
 
 
         ToolTip1.SetToolTip(tkThreshold, "When using fuzzy match for file names, threshold is the number of change we need to transform one file name to another. Obviously, the big the threshold, the fuzzy the match will be. ")

@@ -1,6 +1,7 @@
 Option Strict On
 Option Explicit On
 
+Namespace My
 <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
  Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "8.0.0.0"),  _
  Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -141,8 +142,6 @@ Partial Friend NotInheritable Class MySettings
         End Set
     End Property
 End Class
-
-Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
@@ -150,9 +149,9 @@ Namespace My
     Friend Module MySettingsProperty
         
         <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
-        Friend ReadOnly Property Settings() As Global.AttachmentExplorer.MySettings
+        Friend ReadOnly Property Settings() As Global.AttachmentExplorer.My.MySettings
             Get
-                Return Global.AttachmentExplorer.MySettings.Default
+                Return Global.AttachmentExplorer.My.MySettings.Default
             End Get
         End Property
     End Module
