@@ -88,12 +88,14 @@ Partial Class Options
         '
         'GroupName
         '
+        Me.GroupName.DataPropertyName = "Name"
         Me.GroupName.HeaderText = "Name"
         Me.GroupName.Name = "GroupName"
         '
         'GroupExt
         '
         Me.GroupExt.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.GroupExt.DataPropertyName = "Ext"
         Me.GroupExt.HeaderText = "Extesion"
         Me.GroupExt.Name = "GroupExt"
         '

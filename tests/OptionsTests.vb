@@ -4,9 +4,9 @@ Public Class OptionsTests
     Sub OptionButtonShowsTheFourDefaultExtensionGroups()
         Using frm = Start()
             Dim groups As String() = Nothing
-            OnDialog(Sub(d) groups = CType(d, Options).DataSet1.Tables(0).Rows.Cast(Of Data.DataRow).Select(Function(r) CStr(r(0))).ToArray())
+            OnDialog(Sub(d) groups = CType(d, Options).DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
             frm.ToolStripBtnOption.PerformClick()
-            Assert.Equal({"Documents", "Images", "Web Pages", "Compressed File"}, groups)
+            Assert.Equal({"Documents", "Images", "Web Pages", "Compressed File", Nothing}, groups)
         End Using
     End Sub
 
