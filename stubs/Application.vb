@@ -91,21 +91,36 @@ Public Class Folder
 End Class
 
 Public Class Folders
-    Implements IEnumerable
-    Private ReadOnly m_Folders As List(Of Folder)
+    Inherits Items(Of Folder)
 
     Public Sub New(ByVal folders As IEnumerable(Of Folder))
-        m_Folders = folders.ToList()
+        MyBase.New(folders)
+    End Sub
+End Class
+
+' Outlook's collections: Count, a 1-based Item that takes the index as a number or a string, For Each.
+Public Class Items(Of T)
+    Implements IEnumerable
+    Private ReadOnly m_Items As List(Of T)
+
+    Public Sub New(ByVal items As IEnumerable(Of T))
+        m_Items = items.ToList()
     End Sub
 
     Public ReadOnly Property Count As Integer
         Get
-            Return m_Folders.Count
+            Return m_Items.Count
+        End Get
+    End Property
+
+    Default Public ReadOnly Property Item(ByVal index As Object) As T
+        Get
+            Return m_Items(CInt(index) - 1)
         End Get
     End Property
 
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return m_Folders.GetEnumerator()
+        Return m_Items.GetEnumerator()
     End Function
 End Class
 

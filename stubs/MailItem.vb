@@ -57,15 +57,15 @@ Public Class MailItem
         End Get
     End Property
 
-    Public ReadOnly Property Recipients As Recipients
+    Public ReadOnly Property Recipients As Items(Of Recipient)
         Get
-            Return New Recipients(m_Message.To.Mailboxes.Select(Function(m) New Recipient(m.Name, m.Address)).ToList())
+            Return New Items(Of Recipient)(m_Message.To.Mailboxes.Select(Function(m) New Recipient(m.Name, m.Address)))
         End Get
     End Property
 
-    Public ReadOnly Property Attachments As Attachments
+    Public ReadOnly Property Attachments As Items(Of Attachment)
         Get
-            Return New Attachments(m_Message.Attachments.OfType(Of MimePart)().Select(Function(p, i) New Attachment(p, i + 1)).ToList())
+            Return New Items(Of Attachment)(m_Message.Attachments.OfType(Of MimePart)().Select(Function(p, i) New Attachment(p, i + 1)))
         End Get
     End Property
 
@@ -83,24 +83,6 @@ Public Class MailItem
     End Property
 End Class
 
-Public Class Recipients
-    Private ReadOnly m_Recipients As List(Of Recipient)
-
-    Public Sub New(ByVal recipients As List(Of Recipient))
-        m_Recipients = recipients
-    End Sub
-
-    Public ReadOnly Property Count As Integer
-        Get
-            Return m_Recipients.Count
-        End Get
-    End Property
-
-    Public Function Item(ByVal index As Integer) As Recipient
-        Return m_Recipients(index - 1)
-    End Function
-End Class
-
 Public Class Recipient
     Public ReadOnly Property Name As String
     Public ReadOnly Property Address As String
@@ -109,27 +91,6 @@ Public Class Recipient
         Me.Name = name
         Me.Address = address
     End Sub
-End Class
-
-Public Class Attachments
-    Private ReadOnly m_Attachments As List(Of Attachment)
-
-    Public Sub New(ByVal attachments As List(Of Attachment))
-        m_Attachments = attachments
-    End Sub
-
-    Public ReadOnly Property Count As Integer
-        Get
-            Return m_Attachments.Count
-        End Get
-    End Property
-
-    ' 1-based; the index may come as a number or as a string.
-    Default Public ReadOnly Property Item(ByVal index As Object) As Attachment
-        Get
-            Return m_Attachments(CInt(index) - 1)
-        End Get
-    End Property
 End Class
 
 Public Class Attachment

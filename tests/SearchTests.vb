@@ -1,3 +1,5 @@
+Imports Microsoft.Win32
+
 Public Class SearchTests
 
     <Fact>
@@ -9,6 +11,27 @@ Public Class SearchTests
             Assert.Equal({"Report.doc", ".doc File", "me@example.com", "43", CStr(New Date(2026, 3, 1, 16, 45, 0).ToLocalTime()), "3"}, report.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
             Assert.Equal("Erin Exchange", frm.FileListView.Items("backup.zip").SubItems(2).Text)
         End Using
+    End Sub
+
+    <Fact>
+    Sub TypeAndIconComeFromTheClassRegisteredForTheExtension()
+        Using ext = Registry.ClassesRoot.CreateSubKey(".xls"), cls = Registry.ClassesRoot.CreateSubKey("AETest.Sheet"), cmd = cls.CreateSubKey("shell\open\command")
+            ext.SetValue("", "AETest.Sheet")
+            cls.SetValue("", "Test Sheet")
+            cmd.SetValue("", """/usr/bin/env"" ""%1""")
+        End Using
+        Try
+            Using frm = Start()
+                Search(frm, "budget")
+                Dim budget = frm.FileListView.Items("Budget.xls")
+                Assert.Equal("Test Sheet", budget.SubItems(1).Text)
+                Assert.Equal(frm.imgListSmall.Images.IndexOfKey(".xls"), budget.ImageIndex)
+                Assert.NotEqual(-1, budget.ImageIndex)
+            End Using
+        Finally
+            Registry.ClassesRoot.DeleteSubKeyTree(".xls")
+            Registry.ClassesRoot.DeleteSubKeyTree("AETest.Sheet")
+        End Try
     End Sub
 
     <Fact>
