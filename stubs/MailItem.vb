@@ -10,6 +10,8 @@ Public Class MailItem
         m_Store = store
         Me.FilePath = filePath
         m_Message = MimeMessage.Load(filePath)
+        Recipients = New Items(Of Recipient)(m_Message.To.Mailboxes.Select(Function(m) New Recipient(m.Name, m.Address)))
+        Attachments = New Items(Of Attachment)(m_Message.Attachments.OfType(Of MimePart)().Select(Function(p, i) New Attachment(p, i + 1)))
     End Sub
 
     ' The hexadecimal UTF-8 bytes of the file's path in the store: no "-" and no ",".
@@ -58,16 +60,7 @@ Public Class MailItem
     End Property
 
     Public ReadOnly Property Recipients As Items(Of Recipient)
-        Get
-            Return New Items(Of Recipient)(m_Message.To.Mailboxes.Select(Function(m) New Recipient(m.Name, m.Address)))
-        End Get
-    End Property
-
     Public ReadOnly Property Attachments As Items(Of Attachment)
-        Get
-            Return New Items(Of Attachment)(m_Message.Attachments.OfType(Of MimePart)().Select(Function(p, i) New Attachment(p, i + 1)))
-        End Get
-    End Property
 
     Public ReadOnly Property Parent As Object
         Get
