@@ -616,6 +616,7 @@ Public Class AttachmentExplorer
         FileListView.Groups.AddRange(groups)
 
         ' Assign items to groups.
+        FileListView.BeginUpdate() ' Mono's layout throws when it runs after each item
         For Each item As ListViewItem In FileListView.Items
             Dim subitem_text As String = item.SubItems(subitem_index).Text
             If groupIndex = 2 Then  'Change date to date only format
@@ -623,6 +624,7 @@ Public Class AttachmentExplorer
             End If
             item.Group = groupTables(groupIndex).Item(subitem_text)
         Next item
+        FileListView.EndUpdate()
 
         ' Display the subitem values.
         FileListView.Refresh()

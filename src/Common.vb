@@ -12,6 +12,7 @@ Module Common
     Public DataListView As DataSet
 
     Public Sub Main()
+        Application.EnableVisualStyles()
         Init = True
         Dim frm As New AttachmentExplorer
         frm.app = CreateObject("Outlook.Application")

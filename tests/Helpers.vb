@@ -10,6 +10,7 @@ Module Helpers
     Function Start(Optional ByVal resetSettings As Boolean = True) As AttachmentExplorer
         Environment.SetEnvironmentVariable("OUTLOOK_STORE", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/SampleStore"))
         If resetSettings Then Settings.Reset()
+        Application.EnableVisualStyles()
         Init = True
         Dim frm As New AttachmentExplorer
         frm.app = CreateObject("Outlook.Application")
