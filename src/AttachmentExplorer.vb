@@ -41,6 +41,7 @@ Public Class AttachmentExplorer
 
     Public Sub New()
         InitializeComponent()
+        txtSearch.TextBox.MinimumSize = New Size(120, 0) ' Mono sizes an empty box to its text, 0 px
         If EncryptString(Trim(My.Settings.Email)) = My.Settings.RegCode Then
             registered = True
         Else

@@ -58,6 +58,7 @@ Public Class Options
 
         ' ReadXml appends rows to the tables already in DataSet1, so without Clear every reload
         ' would duplicate the groups.
+        DataGridView1.DataSource = Nothing ' else Mono's grid loses a row when it rebinds
         DataSet1.Clear()
         DataSet1.ReadXml(prsExt)
         DataGridView1.DataSource = DataSet1.Tables(0)

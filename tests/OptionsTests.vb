@@ -44,6 +44,7 @@ Public Class OptionsTests
             opt.ButtonReload.PerformClick()
             Assert.Equal(0, opt.tkThreshold.Value)
             Assert.Equal(4, opt.DataSet1.Tables(0).Rows.Count)
+            Assert.Equal({"Documents", "Images", "Web Pages", "Compressed File", Nothing}, opt.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
         End Using
     End Sub
 

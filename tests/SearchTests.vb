@@ -37,6 +37,7 @@ Public Class SearchTests
     <Fact>
     Sub KeywordKeepsTheFilesWhoseNameHoldsIt()
         Using frm = Start()
+            Assert.Equal(120, frm.txtSearch.TextBox.Width)
             Assert.Equal({"Budget.xls", "Budget1.xls"}, Search(frm, " BUDGET "))
         End Using
     End Sub
