@@ -12,14 +12,19 @@ Module Common
     Public DataListView As DataSet
 
     Public Sub Main()
+        Application.Run(CreateMainForm())
+    End Sub
+
+    ' The main form, joined to Outlook, as the program starts it.
+    Public Function CreateMainForm() As AttachmentExplorer
         Application.EnableVisualStyles()
         Init = True
         Dim frm As New AttachmentExplorer
         frm.app = CreateObject("Outlook.Application")
         frmHandle = frm.Handle
         Init = False
-        Application.Run(frm)
-    End Sub
+        Return frm
+    End Function
 
     ' The registration code of an e-mail address.
     Public Function EncryptString(ByVal text As String) As String

@@ -2,7 +2,7 @@ Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Starts the main form as Sub Main does, on the sample store of stubs/.
+' Starts the main form through Sub Main's own CreateMainForm, on the sample store of stubs/.
 Module Helpers
 
     Public ReadOnly Settings As Global.AttachmentExplorer.My.MySettings = Global.AttachmentExplorer.My.MySettings.Default
@@ -10,12 +10,7 @@ Module Helpers
     Function Start(Optional ByVal resetSettings As Boolean = True) As AttachmentExplorer
         Environment.SetEnvironmentVariable("OUTLOOK_STORE", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/SampleStore"))
         If resetSettings Then Settings.Reset()
-        Application.EnableVisualStyles()
-        Init = True
-        Dim frm As New AttachmentExplorer
-        frm.app = CreateObject("Outlook.Application")
-        frmHandle = frm.Handle
-        Init = False
+        Dim frm = CreateMainForm()
         frm.Show()
         Return frm
     End Function
