@@ -247,6 +247,7 @@ Public Class AttachmentExplorer
         Dim oFolders As Outlook.Folders = oFolder.Folders
         If (oFolders.Count And Not StopSearch) Then
             For Each SubFolder In oFolders
+                Dim counted As Long = jFolder
                 Select Case (Trim(folderFilter))
                     Case "Inbox Only"
                         If SubFolder.FolderPath.EndsWith("Inbox") Then
@@ -277,7 +278,8 @@ Public Class AttachmentExplorer
                             Application.DoEvents()
                         End If
                 End Select
-                LoadFolderCount(SubFolder, folderFilter)
+                ' Descend where LoadFolderList does: into a folder it searches, or toward a browsed folder
+                If jFolder > counted Or InStr(folderFilter, SubFolder.FolderPath & "\") = 1 Then LoadFolderCount(SubFolder, folderFilter)
             Next
         End If
         Me.Cursor = Cursors.Default
@@ -502,7 +504,7 @@ Public Class AttachmentExplorer
                 ToolStripComboExtFilter.Items.Add(DataSet1.Tables(0).Rows(i).Item(0).ToString)
             Next
             DataSet1.Clear()
-            If ToolStripComboExtFilter.Items.Count = 0 Then
+            If ToolStripComboExtFilter.Items.Count = 1 Then 'only "Extension Group"
                 ToolStripComboExtFilter.Enabled = False
             Else
                 ToolStripComboExtFilter.Enabled = True
@@ -533,7 +535,7 @@ Public Class AttachmentExplorer
                 FileHash.Clear()
 
             End If
-            FileHash = New Hashtable
+            FileHash = New Hashtable(StringComparer.InvariantCultureIgnoreCase) 'as the list finds its keys
             DataListView = Nothing
 
             setupExtGroup()
@@ -604,7 +606,7 @@ Public Class AttachmentExplorer
         ' Remove existing groups.
         FileListView.Groups.Clear()
 
-        If groupIndex = 100 Then  'No Groups
+        If groupIndex = 100 OrElse groupTables(groupIndex) Is Nothing Then  'No Groups, or no search yet
             Exit Sub
         End If
 
@@ -655,11 +657,11 @@ Public Class AttachmentExplorer
             item = app.Session.GetItemFromID(result(0), app.Session.DefaultStore.StoreID)
             If Not item Is Nothing And Not item.Attachments.Item(result(1)) Is Nothing Then
                 If GetExtension(item.Attachments.Item(result(1)).FileName) = "" Then  ' Text file always displays as ""
-                    Dim filename As String = System.IO.Path.GetTempFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
+                    Dim filename As String = System.IO.Path.GetTempPath & System.IO.Path.GetRandomFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
                     item.Attachments(result(1)).SaveAsFile(filename)
                     Shell("notepad """ & filename & """", vbNormalFocus)
                 Else    'Open other files using default program
-                    Dim newfilename As String = System.IO.Path.GetTempFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
+                    Dim newfilename As String = System.IO.Path.GetTempPath & System.IO.Path.GetRandomFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
                     item.Attachments(result(1)).SaveAsFile(newfilename)
                     Diagnostics.Process.Start(newfilename)
                 End If
@@ -705,7 +707,7 @@ Public Class AttachmentExplorer
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub
@@ -828,7 +830,7 @@ Public Class AttachmentExplorer
             FileListView.Items.Clear()
             For n = 0 To DataListView.Tables("Listview").Rows.Count - 1
 
-                If InStr(extFilter, DataListView.Tables("Listview").Rows(n).Item(6).ToString) > 0 Then
+                If DataListView.Tables("Listview").Rows(n).Item(6).ToString <> "" And InStr(extFilter, DataListView.Tables("Listview").Rows(n).Item(6).ToString) > 0 Then
 
 
                     SubItems = FileListView.Items.Add(DataListView.Tables("Listview").Rows(n).Item(0).ToString, DataListView.Tables("Listview").Rows(n).Item(0).ToString, imgListSmall.Images.IndexOfKey(GetExtension(DataListView.Tables("Listview").Rows(n).Item(0).ToString)))
@@ -994,11 +996,11 @@ Public Class AttachmentExplorer
             item = app.Session.GetItemFromID(result(0), app.Session.DefaultStore.StoreID)
             If Not item Is Nothing And Not item.Attachments.Item(result(1)) Is Nothing Then
                 If GetExtension(item.Attachments.Item(result(1)).FileName) = "" Then 'Text file always displays as ""
-                    Dim filename As String = System.IO.Path.GetTempFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
+                    Dim filename As String = System.IO.Path.GetTempPath & System.IO.Path.GetRandomFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
                     item.Attachments(result(1)).SaveAsFile(filename)
                     Shell("notepad """ & filename & """", vbNormalFocus)
                 Else    'Open other files using default program
-                    Dim newfilename As String = System.IO.Path.GetTempFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
+                    Dim newfilename As String = System.IO.Path.GetTempPath & System.IO.Path.GetRandomFileName & System.IO.Path.GetFileName(item.Attachments(result(1)).FileName)
                     item.Attachments(result(1)).SaveAsFile(newfilename)
                     Diagnostics.Process.Start(newfilename)
                 End If
@@ -1032,6 +1034,7 @@ Public Class AttachmentExplorer
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
 Public Class FileTests
 
     Private Shared Function Opened(ByVal name As String) As String()
-        Return Directory.GetFiles(Path.GetTempPath(), "*.tmp" & name).Select(AddressOf File.ReadAllText).ToArray()
+        Return Directory.GetFiles(Path.GetTempPath(), "*" & name).Select(AddressOf File.ReadAllText).ToArray()
     End Function
 
     <Fact>

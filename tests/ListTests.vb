@@ -3,6 +3,7 @@ Public Class ListTests
     <Fact>
     Sub GroupByDateFromTypeAndNone()
         Using frm = Start()
+            frm.GroupDateStripMenuItem.PerformClick() ' before any search
             Search(frm)
             Dim report = frm.FileListView.Items("Report.doc")
             frm.GroupDateStripMenuItem.PerformClick()

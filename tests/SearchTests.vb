@@ -99,8 +99,7 @@ Public Class SearchTests
         Using frm = Start()
             Search(frm)
             frm.ToolStripComboExtFilter.SelectedItem = "Images"
-            Assert.Contains("photo.jpg", Names(frm.FileListView))
-            Assert.DoesNotContain("Budget.xls", Names(frm.FileListView))
+            Assert.Equal({"photo.jpg"}, Names(frm.FileListView))
             frm.ToolStripComboExtFilter.SelectedItem = "Extension Group"
             Assert.Equal(9, frm.FileListView.Items.Count)
 
