@@ -304,7 +304,7 @@ Public Class AttachmentExplorer
 
                             ToolStripStatusLabel1.Text = "Searching attachment in " & SubFolder.FolderPath & "  - " & iFolder & "/" & jFolder
                             ' Access only the inbox folder
-                            LoadAttactmentToTree(SubFolder)
+                            LoadAttachmentsToListView(SubFolder)
                             LoadFolderList(SubFolder, folderFilter)
                             ToolStripProgressBar1.Value = iFolder
                         End If
@@ -314,7 +314,7 @@ Public Class AttachmentExplorer
                             Application.DoEvents()
                             ToolStripStatusLabel1.Text = "Searching attachment in " & SubFolder.FolderPath & "  - " & iFolder & "/" & jFolder
 
-                            LoadAttactmentToTree(SubFolder)
+                            LoadAttachmentsToListView(SubFolder)
                             LoadFolderList(SubFolder, folderFilter)
                             ToolStripProgressBar1.Value = iFolder
                         End If
@@ -324,7 +324,7 @@ Public Class AttachmentExplorer
                             Application.DoEvents()
                             ToolStripStatusLabel1.Text = "Searching attachment in " & SubFolder.FolderPath & "  - " & iFolder & "/" & jFolder
 
-                            LoadAttactmentToTree(SubFolder)
+                            LoadAttachmentsToListView(SubFolder)
                             LoadFolderList(SubFolder, folderFilter)
                             ToolStripProgressBar1.Value = iFolder
                         End If
@@ -334,7 +334,7 @@ Public Class AttachmentExplorer
                             Application.DoEvents()
                             ToolStripStatusLabel1.Text = "Searching attachment in " & SubFolder.FolderPath & "  - " & iFolder & "/" & jFolder
 
-                            LoadAttactmentToTree(SubFolder)
+                            LoadAttachmentsToListView(SubFolder)
                             LoadFolderList(SubFolder, folderFilter)
                             ToolStripProgressBar1.Value = iFolder
                         End If
@@ -343,7 +343,7 @@ Public Class AttachmentExplorer
                         Application.DoEvents()
                         ToolStripStatusLabel1.Text = "Searching attachment in " & SubFolder.FolderPath & "  - " & iFolder & "/" & jFolder
 
-                        LoadAttactmentToTree(SubFolder)
+                        LoadAttachmentsToListView(SubFolder)
                         LoadFolderList(SubFolder, folderFilter)
                         ToolStripProgressBar1.Value = iFolder
                     Case Else
@@ -352,7 +352,7 @@ Public Class AttachmentExplorer
                             Application.DoEvents()
                             ToolStripStatusLabel1.Text = "Searching attachment in " & SubFolder.FolderPath & "  - " & iFolder & "/" & jFolder
 
-                            LoadAttactmentToTree(SubFolder)
+                            LoadAttachmentsToListView(SubFolder)
                             LoadFolderList(SubFolder, folderFilter)
                             ToolStripProgressBar1.Value = iFolder
                         ElseIf InStr(folderFilter, SubFolder.FolderPath & "\") = 1 Then
@@ -370,7 +370,7 @@ Public Class AttachmentExplorer
 
 
 
-    Private Sub LoadAttactmentToTree(ByVal folder As Outlook.Folder)
+    Private Sub LoadAttachmentsToListView(ByVal folder As Outlook.Folder)
 
         Try
             Dim filter As String = "@SQL=""" & PROPTAG & PR_HAS_ATTACH & """ = 1"
