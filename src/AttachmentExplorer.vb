@@ -401,7 +401,7 @@ Public Class AttachmentExplorer
                     If r("MessageClass") = "IPM.Note" Then
                         item = app.Session.GetItemFromID(r("EntryID"), folder.StoreID)
                         If item.Attachments.Count > 0 Then
-                            Dim p2 As String
+                            Dim sentDate As String
                             Dim file_type As String
                             For j = 1 To item.Attachments.Count
                                 ' If search text box is empty then add all files
@@ -411,7 +411,7 @@ Public Class AttachmentExplorer
                                 End If
 
                                 file_type = GetAssociatedProgram(item.Attachments.Item(j).FileName, "file type")
-                                p2 = Format(item.SentOn, "yyyy/MM/dd")
+                                sentDate = Format(item.SentOn, "yyyy/MM/dd")
 
                                 If file_type = "" Then file_type = GetExtension(item.Attachments.Item(j).FileName) & " File"
                                 'Icon Extract associated icon for an item
@@ -464,8 +464,8 @@ Public Class AttachmentExplorer
 
 
                                 ' Sent Date Group
-                                If Not groupTables(2).Contains(p2) Then
-                                    groupTables(2).Add(p2, New ListViewGroup(p2, HorizontalAlignment.Left))
+                                If Not groupTables(2).Contains(sentDate) Then
+                                    groupTables(2).Add(sentDate, New ListViewGroup(sentDate, HorizontalAlignment.Left))
                                 End If
 
                             Next
