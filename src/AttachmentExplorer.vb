@@ -800,7 +800,7 @@ Public Class AttachmentExplorer
 
         Dim item As String = ToolStripComboExtFilter.SelectedItem.ToString
         Dim extFilter As String
-        Dim SubItems As ListViewItem
+        Dim newItem As ListViewItem
         Dim row As DataRow
         Dim n As Long
         Try
@@ -810,12 +810,12 @@ Public Class AttachmentExplorer
                 End If
                 FileListView.Items.Clear()
                 For Each row In DataListView.Tables("Listview").Rows
-                    SubItems = FileListView.Items.Add(row(0), row(0), imgListSmall.Images.IndexOfKey(GetExtension(row(0))))
-                    SubItems.SubItems.Add(row(1))
-                    SubItems.SubItems.Add(row(2))
-                    SubItems.SubItems.Add(row(3))
-                    SubItems.SubItems.Add(row(4))
-                    SubItems.SubItems.Add(row(5))
+                    newItem = FileListView.Items.Add(row(0), row(0), imgListSmall.Images.IndexOfKey(GetExtension(row(0))))
+                    newItem.SubItems.Add(row(1))
+                    newItem.SubItems.Add(row(2))
+                    newItem.SubItems.Add(row(3))
+                    newItem.SubItems.Add(row(4))
+                    newItem.SubItems.Add(row(5))
                 Next
 
                 Exit Sub
@@ -833,12 +833,12 @@ Public Class AttachmentExplorer
                 If DataListView.Tables("Listview").Rows(n).Item(6).ToString <> "" And InStr(extFilter, DataListView.Tables("Listview").Rows(n).Item(6).ToString) > 0 Then
 
 
-                    SubItems = FileListView.Items.Add(DataListView.Tables("Listview").Rows(n).Item(0).ToString, DataListView.Tables("Listview").Rows(n).Item(0).ToString, imgListSmall.Images.IndexOfKey(GetExtension(DataListView.Tables("Listview").Rows(n).Item(0).ToString)))
-                    SubItems.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(1).ToString)
-                    SubItems.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(2).ToString)
-                    SubItems.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(3).ToString)
-                    SubItems.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(4).ToString)
-                    SubItems.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(5).ToString)
+                    newItem = FileListView.Items.Add(DataListView.Tables("Listview").Rows(n).Item(0).ToString, DataListView.Tables("Listview").Rows(n).Item(0).ToString, imgListSmall.Images.IndexOfKey(GetExtension(DataListView.Tables("Listview").Rows(n).Item(0).ToString)))
+                    newItem.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(1).ToString)
+                    newItem.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(2).ToString)
+                    newItem.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(3).ToString)
+                    newItem.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(4).ToString)
+                    newItem.SubItems.Add(DataListView.Tables("Listview").Rows(n).Item(5).ToString)
                 End If
             Next
 
