@@ -789,7 +789,7 @@ Public Class AttachmentExplorer
 #End Region
 
 
-    Private Sub ToolStripComboFilter_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripComboExtFilter.MouseHover
+    Private Sub ToolStripComboExtFilter_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripComboExtFilter.MouseHover
         Try
             ToolStripComboExtFilter.ToolTipText = extGroup.Item(ToolStripComboExtFilter.Text)
         Catch ex As Exception
