@@ -13,7 +13,7 @@ Public Class AttachmentExplorer
     Dim iFolder As Long = 0  'number of folders searched so far
     Dim jFolder As Long  'total folder count to search
 
-    'Create 3 groups for Title, From and Sent Date
+    'Create 3 groups for File Type, From and Sent Date
     Dim groupTables(3) As Hashtable
 
     'Create 1 hash table to hold all file information
