@@ -16,8 +16,7 @@ Public Class Options
             tkThreshold.Value = My.Settings.FuzzyMatchLD
             ComboBoxFolder.Text = My.Settings.DefaultFolderFilter
 
-            Dim strExt As String = My.Settings.ExtGroup
-            Dim prsExt As New StringReader(strExt)
+            Dim prsExt As New StringReader(My.Settings.ExtGroup)
 
             DataSet1.ReadXml(prsExt)
             DataGridView1.DataSource = DataSet1.Tables(0)
@@ -53,8 +52,7 @@ Public Class Options
         tkThreshold.Value = My.Settings.FuzzyMatchLD
         ComboBoxFolder.Text = My.Settings.DefaultFolderFilter
 
-        Dim strExt As String = My.Settings.ExtGroup
-        Dim prsExt As New StringReader(strExt)
+        Dim prsExt As New StringReader(My.Settings.ExtGroup)
 
         ' ReadXml appends rows to the tables already in DataSet1, so without Clear every reload
         ' would duplicate the groups.
