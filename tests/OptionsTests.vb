@@ -79,7 +79,12 @@ Public Class OptionsTests
 
     <Fact>
     Sub WindowLocationAndLowerListViewAreKeptAcrossRuns()
-        Using frm = Start()
+        ' A first start: no user.config stored yet.
+        For Each config In Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories).Where(Function(f) f.Contains("AttachmentExplorer.Tests"))
+            File.Delete(config)
+        Next
+        Settings.Reload()
+        Using frm = Start(resetSettings:=False)
             frm.Location = New Drawing.Point(120, 80)
             frm.HashViewIcon.PerformClick()
         End Using
@@ -91,6 +96,8 @@ Public Class OptionsTests
         End Using
         Settings.Reload()
         Assert.Equal(View.Details, Settings.HashView)
+        Assert.Equal("All Folders", Settings.DefaultFolderFilter)
+        Assert.Equal(Settings.Properties("ExtGroup").DefaultValue, Settings.ExtGroup)
     End Sub
 
     <Fact>
