@@ -80,8 +80,8 @@ Public Class OptionsTests
     <Fact>
     Sub WindowLocationAndLowerListViewAreKeptAcrossRuns()
         ' A first start: no user.config stored yet.
-        For Each config In Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories).Where(Function(f) f.Contains("AttachmentExplorer.Tests"))
-            File.Delete(config)
+        For Each config In Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)).GetFiles("user.config", SearchOption.AllDirectories).Where(Function(f) f.FullName.Contains("AttachmentExplorer.Tests"))
+            config.Delete()
         Next
         Settings.Reload()
         Using frm = Start(resetSettings:=False)
